@@ -1,0 +1,12 @@
+Public NotInheritable Class GradientFill
+
+    ''' <summary>
+    ''' Direction in which a gradient fill runs.
+    ''' </summary>
+    Public Enum FillDirection
+        LeftToRight
+        TopToBottom
+    End Enum
+
+
+End Class
