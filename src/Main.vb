@@ -61,6 +61,10 @@ Module Main
     ''' splash is shown before the licence check, and settings load before the main form. Finally
     ''' always restores the taskbar, even after a start-up error.
     ''' </summary>
+    Sub Main(ByVal args As String())
+        MainSub(args)
+    End Sub
+
     Sub MainSub(ByVal args As String())
         Try
 
@@ -69,12 +73,12 @@ Module Main
 
 
             'Percorso dell'applicazione
-            ApplicationPath = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+            ApplicationPath = Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath)
 
             'Configura log
             Dim file_config As String = Path.Combine(ApplicationPath, "config_log4net.xml")
-            ' The log configuration file is read from the application folder, which is taken from
-            ' the assembly CodeBase.
+            ' The log configuration file is read from the application folder, the local path of the
+            ' assembly CodeBase URI.
             Dim logFileInfo As New FileInfo(file_config)
 
             log4net.Config.XmlConfigurator.Configure(logFileInfo)

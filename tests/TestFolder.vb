@@ -1,0 +1,20 @@
+Imports System.IO
+Imports JCatch.Settings
+
+' Main, ApplicationPath and ApplicationSettings are shared state: the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Friend Module TestFolder
+
+    ''' <summary>
+    ''' Points the application at a fresh folder and loads the default settings there, as the
+    ''' start does, then returns the readings file's path.
+    ''' </summary>
+    Friend Function NewApplicationFolder() As String
+        Main.ApplicationPath = Path.Combine(Path.GetTempPath(), "JCatchTest-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Main.ApplicationPath)
+        Main.ApplicationSettings = New SettingsManager(Nothing)
+        Return Main.ApplicationSettings.Settings.NomePathFileOutput
+    End Function
+
+End Module
