@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Reflection
 Imports JCatch.Settings
 
 ' Main, ApplicationPath and ApplicationSettings are shared state: the tests run one at a time.
@@ -16,5 +17,13 @@ Friend Module TestFolder
         Main.ApplicationSettings = New SettingsManager(Nothing)
         Return Main.ApplicationSettings.Settings.NomePathFileOutput
     End Function
+
+    ''' <summary>
+    ''' Raises a control's event as the operator's click or key does, through its On... method, so
+    ''' that the form's own handler runs.
+    ''' </summary>
+    Friend Sub Raise(ByVal control As Control, ByVal onEvent As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, New Object() {e})
+    End Sub
 
 End Module
