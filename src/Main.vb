@@ -56,15 +56,15 @@ Module Main
     'Implementazione del log
     Friend ReadOnly Logger As ILog = LogManager.GetLogger(GetType(Main))
 
+    Sub Main(ByVal args As String())
+        MainSub(args)
+    End Sub
+
     ''' <summary>
     ''' Order matters: the taskbar is hidden first, log4net is configured before any log call, the
     ''' splash is shown before the licence check, and settings load before the main form. Finally
     ''' always restores the taskbar, even after a start-up error.
     ''' </summary>
-    Sub Main(ByVal args As String())
-        MainSub(args)
-    End Sub
-
     Sub MainSub(ByVal args As String())
         Try
 
