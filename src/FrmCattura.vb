@@ -340,6 +340,7 @@ Public Class FrmCattura
     Private Sub picVisualLetture_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles picVisualLetture.Click
         Dim FrmL As New FrmLetture(_ObjLetturaFile, True)
         FrmL.ShowDialog()
+        FrmL.Dispose()
         ' The count is re-read because the dialog works on the same file object.
         AggiornaInfoFile()
         txCodice.Focus()

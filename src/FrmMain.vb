@@ -20,12 +20,14 @@ Public Class FrmMain
     Private Sub picCatturaDati_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picCatturaDati.Click
         Dim frmCattura As FrmCattura = New FrmCattura
         frmCattura.ShowDialog()
+        frmCattura.Dispose()
 
     End Sub
 
     Private Sub picImpostazioni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picImpostazioni.Click
         Dim frmImpo As FrmImpostazioni = New FrmImpostazioni()
         frmImpo.ShowDialog()
+        frmImpo.Dispose()
 
     End Sub
 
@@ -34,6 +36,7 @@ Public Class FrmMain
         frmSplash.WindowState = FormWindowState.Maximized
         frmSplash.TopMost = True
         frmSplash.ApriAbout()
+        frmSplash.Dispose()
 
     End Sub
 
