@@ -149,7 +149,7 @@ Public Class FrmCattura
                     End If
                 End If
             End If
-            If Not _ObjLettura.ValidaQuantita(Convert.ToDecimal(StrQuantita), MsgValidazione) Then
+            If Not _ObjLettura.ValidaQuantita(Convert.ToDecimal(StrQuantita, Globalization.CultureInfo.InvariantCulture), MsgValidazione) Then
                 Return False
             End If
             Return True
@@ -203,7 +203,7 @@ Public Class FrmCattura
                 Return False
             End If
 
-            _ObjLettura.Quantita = Convert.ToDecimal(StrQuantita)
+            _ObjLettura.Quantita = Convert.ToDecimal(StrQuantita, Globalization.CultureInfo.InvariantCulture)
 
             Return True
 
@@ -261,10 +261,9 @@ Public Class FrmCattura
     End Sub
 
     Private Sub picConferma_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles picConferma.Click
-        ' Or does not short-circuit, so both setters always run, and a rejected code can be
-        ' followed by a second message about the quantity. OrElse would stop after the first
-        ' rejection.
-        If Not SetLetturaCodice(Me.txCodice.Text) Or Not SetLetturaQuantita(Me.txQuantita.Text) Then Exit Sub
+        ' OrElse stops at the first rejection, so a rejected code is not followed by a second
+        ' message about the quantity.
+        If Not SetLetturaCodice(Me.txCodice.Text) OrElse Not SetLetturaQuantita(Me.txQuantita.Text) Then Exit Sub
 
         SalvaLettura()
     End Sub

@@ -24,6 +24,12 @@ Public Class JobTests
             Assert.Matches("^ART-0[A-Za-z0-9]{3};2,5$", File.ReadAllLines(fileLetture).Single())
             Assert.EndsWith("Tot. Letture: 1", frm.lblInfoFile.Text)
         End Using
+        InItalian(Sub()
+                      Capture("ART-0043", "2.5").Dispose()
+                      Assert.Matches("^ART-0[A-Za-z0-9]{3};2,5$", File.ReadAllLines(fileLetture)(1))
+                      Dim csv As New LettureFileCSV(fileLetture, Main.ApplicationSettings.Settings.SettingsCSV)
+                      Assert.Equal({2.5D, 2.5D}, csv.ReadLettureFile().Select(Function(lettura) lettura.Quantita))
+                  End Sub)
     End Sub
 
     <Fact>
@@ -38,6 +44,11 @@ Public Class JobTests
         Assert.Matches("^ART-0[A-Za-z0-9]{3} {17}0000000002500$", record)
         Dim lf As New LettureFileLF(Main.ApplicationSettings.Settings.NomePathFileOutput, Main.ApplicationSettings.Settings.SettingsLF)
         Assert.Equal(2.5D, lf.ParseRecord(record).Quantita)
+        InItalian(Sub()
+                      Dim recordItaliano As String = lf.FormatRecord(New Lettura With {.Codice = "ART-0042", .Quantita = 2.5D})
+                      Assert.EndsWith("0000000002500", recordItaliano)
+                      Assert.Equal(2.5D, lf.ParseRecord(recordItaliano).Quantita)
+                  End Sub)
     End Sub
 
     <Fact>
@@ -132,6 +143,11 @@ Public Class JobTests
         Main.ApplicationSettings = New SettingsManager(Nothing)
         Dim csv As New LettureFileCSV(fileLetture, Main.ApplicationSettings.Settings.SettingsCSV)
         Assert.Matches("^ART-0[A-Za-z0-9]{3},2\.5$", csv.FormatRecord(New Lettura With {.Codice = "ART-0042", .Quantita = 2.5D}))
+        InItalian(Sub()
+                      Dim record As String = csv.FormatRecord(New Lettura With {.Codice = "ART-0042", .Quantita = 2.5D})
+                      Assert.Matches(",2\.5$", record)
+                      Assert.Equal(2.5D, csv.ParseRecord(record).Quantita)
+                  End Sub)
 
         File.WriteAllText(fileSettings, File.ReadAllText(fileSettings).Replace("""LenCodice"": 25", """LenCodice"": 0"))
         Dim ex As Exception = Assert.ThrowsAny(Of Exception)(Function() New SettingsManager(Nothing))

@@ -49,6 +49,8 @@ Public Class RuleTests
         Assert.Contains("I caratteri di esportazione del codice sono inferiori", Refused(Sub() lf.FormatRecord(New Lettura With {.Codice = New String("A"c, 26), .Quantita = 1})))
         Assert.Contains("inferiore alla configurazione", Refused(Sub() lf.ParseRecord(New String("0"c, 37))))
         Assert.Contains("maggiore alla configurazione", Refused(Sub() lf.ParseRecord(New String("0"c, 39))))
+        Assert.Contains("della quatita sono inferiori", Refused(Sub() lf.FormatRecord(New Lettura With {.Codice = "ART-0042", .Quantita = 12345678901D})))
+        Assert.Contains("della quatita sono inferiori", Refused(Sub() lf.FormatRecord(New Lettura With {.Codice = "ART-0042", .Quantita = 1.2345D})))
 
         settingsLF.LenQuantitaDecimale = 0
         Dim senzaDecimali As New LettureFileLF(fileLetture, settingsLF)

@@ -1,5 +1,7 @@
 Imports System.IO
+Imports System.Globalization
 Imports System.Reflection
+Imports System.Threading
 Imports JCatch.Settings
 
 ' Main, ApplicationPath and ApplicationSettings are shared state: the tests run one at a time.
@@ -24,6 +26,19 @@ Friend Module TestFolder
     ''' </summary>
     Friend Sub Raise(ByVal control As Control, ByVal onEvent As String, ByVal e As EventArgs)
         GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, New Object() {e})
+    End Sub
+
+    ''' <summary>
+    ''' Runs an action under a culture whose decimal mark is the comma, as on an Italian terminal.
+    ''' </summary>
+    Friend Sub InItalian(ByVal action As Action)
+        Dim culture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("it-IT")
+        Try
+            action()
+        Finally
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
 End Module

@@ -529,7 +529,7 @@ Namespace Letture
                 End If
 
                 Dim quantita As String
-                quantita = Lettura.Quantita.ToString
+                quantita = Lettura.Quantita.ToString(Globalization.CultureInfo.InvariantCulture)
                 ' A quantity such as 2.5 is written as "2,5" unless the separator is itself a
                 ' comma. With a comma separator the dot is kept, so the quantity field never
                 ' contains the separator. ParseRecord turns commas back into dots before
@@ -579,7 +579,7 @@ Namespace Letture
                 letturaRecord.Codice = codice
                 ' The Quantita setter throws on zero, so a record with quantity 0 cannot be read
                 ' back.
-                letturaRecord.Quantita = Convert.ToDecimal(sQuantita.Replace(",", "."))
+                letturaRecord.Quantita = Convert.ToDecimal(sQuantita.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
 
                 Return letturaRecord
             Catch ex As Exception

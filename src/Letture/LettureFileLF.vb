@@ -140,7 +140,7 @@ Namespace Letture
                     ' The fraction is split at "." to keep only its digits. For 12.345 this gives
                     ' "12" and "345", since 0.345 becomes "0.345".
                     QuantitaInt = Decimal.Truncate(Lettura.Quantita).ToString
-                    QuantitaDec = (Lettura.Quantita - Decimal.Truncate(Lettura.Quantita)).ToString.Split("."c)(1)
+                    QuantitaDec = (Lettura.Quantita - Decimal.Truncate(Lettura.Quantita)).ToString(Globalization.CultureInfo.InvariantCulture).Split("."c)(1)
                 Else
                     QuantitaInt = Decimal.Truncate(Lettura.Quantita).ToString
                     ' A whole quantity gets the decimal digit "0". With a '0' pad and
@@ -148,7 +148,8 @@ Namespace Letture
                     QuantitaDec = "0"
                 End If
                 ' controllo posteriore alla formattazione
-                If (QuantitaInt.Length + QuantitaDec.Length > Me.LenQuantitaIntera + Me.LenQuantitaDecimale) Then Throw New System.Exception(String.Format("Errore formattazione record. I caratteri di esportazione della quatita sono inferiori al valore acquisito. [Q.tà: {0} Lung.: {1} Lung.Esport.: {2}]", Lettura.Quantita.ToString, QuantitaInt.Length + QuantitaDec.Length, Me.LenQuantitaIntera))
+                ' Each part must fit its own field; trailing zeros of the decimals may be cut below.
+                If (QuantitaInt.Length > Me.LenQuantitaIntera OrElse QuantitaDec.TrimEnd("0"c).Length > Me.LenQuantitaDecimale) Then Throw New System.Exception(String.Format("Errore formattazione record. I caratteri di esportazione della quatita sono inferiori al valore acquisito. [Q.tà: {0} Lung.: {1} Lung.Esport.: {2}]", Lettura.Quantita.ToString, QuantitaInt.Length + QuantitaDec.Length, Me.LenQuantitaIntera))
                 ' formatta la quantita
                 Quantita = QuantitaInt.PadLeft(Me.LenQuantitaIntera, Me.PadCharQuantita) & QuantitaDec.PadRight(Me.LenQuantitaDecimale, Me.PadCharQuantita).Substring(0, Me.LenQuantitaDecimale)
                 ' formattazione del record
@@ -195,7 +196,7 @@ Namespace Letture
                 Lettura.Codice = RecordCodice
                 ' The quantity is rebuilt as "integer.decimals" before conversion, e.g.
                 ' "0000000012" and "500" give "0000000012.500".
-                Lettura.Quantita = Convert.ToDecimal(String.Format("{0}.{1}", RecordQuantitaIntera, RecordQuantitaDecimale))
+                Lettura.Quantita = Convert.ToDecimal(String.Format("{0}.{1}", RecordQuantitaIntera, RecordQuantitaDecimale), Globalization.CultureInfo.InvariantCulture)
                 Return Lettura
 
             Catch ex As Exception
