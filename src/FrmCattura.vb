@@ -6,7 +6,7 @@ Public Class FrmCattura
     Private _ObjLetturaFile As LettureFile
     Private _ObjLettura As Lettura
 
-    Private Sub FrmBase_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmCattura_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Main.Logger.Info("Avvio raccolta dati...")
 

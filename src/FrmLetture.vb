@@ -93,7 +93,7 @@ Public Class FrmLetture
 
     Private Sub picElimina_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picElimina.Click
         Dim index As Integer
-        Dim lentura As Lettura
+        Dim lettura As Lettura
 
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -124,10 +124,10 @@ Public Class FrmLetture
                     For Each index In indici
                         ' ListView row N is _LstObjLetture(N) because LoadListaLetture fills the
                         ' list in the same order, with no sorting of its own.
-                        lentura = _LstObjLetture(index)
+                        lettura = _LstObjLetture(index)
                         _LstObjLetture.RemoveAt(index)
-                        If Not lentura Is Nothing Then
-                            Logger.InfoFormat("Eliminato record: Codice={0} Quantita={1}", lentura.Codice, lentura.Quantita.ToString)
+                        If Not lettura Is Nothing Then
+                            Logger.InfoFormat("Eliminato record: Codice={0} Quantita={1}", lettura.Codice, lettura.Quantita.ToString)
                         Else
                             Logger.Info("Eliminato record")
                         End If

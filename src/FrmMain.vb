@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 
 Public Class FrmMain
 
-    Private Sub FrmBase_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim version As System.Version = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version
         lblVersion.Text = String.Format("ver. {0}.{1}.{2} ", version.Major, version.Minor, version.Build)
 

@@ -58,7 +58,7 @@ Public Class FrmSplash
         Me.Close()
     End Sub
 
-    Private Sub FrmBase_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmSplash_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim vers As Version = System.Reflection.Assembly.GetExecutingAssembly.GetName.Version
 
         Dim ver As String = String.Format("ver. {0}.{1}.{2} ", vers.Major, vers.Minor, vers.Build)

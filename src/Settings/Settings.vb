@@ -210,7 +210,7 @@ Namespace Settings
 
         Private Const _NomeFileSettings As String = "Settings.json"
         Private Const _NomeFileOutputDefault As String = "JCatchLetture.csv"
-        Private Const _FormatoFileOutputDeafult As Integer = JCatch.Letture.EnumFormatoFileOutput.CSV
+        Private Const _FormatoFileOutputDefault As Integer = JCatch.Letture.EnumFormatoFileOutput.CSV
 
         Private _NomePathFileSettingsDefault = Nothing
         Private _Settings As Settings = Nothing
@@ -243,7 +243,7 @@ Namespace Settings
             ' se non viene passato il path dei settings carica i dati dal file di default
             If (SettingsPathFile Is Nothing) Then
                 ' se il file di default non esiste, viene creato con i valori di default
-                If (Not System.IO.File.Exists(_NomePathFileSettingsDefault)) Then FileSettingsCreateDeafult()
+                If (Not System.IO.File.Exists(_NomePathFileSettingsDefault)) Then FileSettingsCreateDefault()
                 ' The file is read back even right after being created, so Settings always comes
                 ' from the file.
                 SettingsPathFile = _NomePathFileSettingsDefault
@@ -261,13 +261,13 @@ Namespace Settings
         ''' Writes the output file name, CSV format and the sub-settings defaults from the Settings
         ''' constructor.
         ''' </summary>
-        Private Sub FileSettingsCreateDeafult()
+        Private Sub FileSettingsCreateDefault()
             ' Crea il file di settings con i valori di default
 
             Try
                 ' inizializza l'istanza dei settings
                 Me.Settings = New Settings
-                Me.Settings.FormatoFileOutput = _FormatoFileOutputDeafult
+                Me.Settings.FormatoFileOutput = _FormatoFileOutputDefault
                 Me.Settings.NomeFileOutput = _NomeFileOutputDefault
                 ' crea la configurazione nel file di settings
                 SaveSettingToFile(_NomePathFileSettingsDefault)
