@@ -46,13 +46,11 @@ Namespace Letture
         ''' only on failure.
         ''' </summary>
         Friend Function ValidaCodice(ByVal Codice As String, Optional ByRef MsgValidazione As String = "")
-            Dim msg As String = ""
             Dim flg As Boolean = True
 
             If String.IsNullOrEmpty(Codice) OrElse Codice.Trim.Length = 0 Then
-                msg = "Codice non valido."
                 flg = False
-                MsgValidazione = msg
+                MsgValidazione = "Codice non valido."
             End If
 
             Return flg
@@ -62,13 +60,11 @@ Namespace Letture
         ''' Zero is the only value rejected, so negative quantities pass.
         ''' </summary>
         Friend Function ValidaQuantita(ByVal Quantita As Decimal, Optional ByRef MsgValidazione As String = "")
-            Dim msg As String = ""
             Dim flg As Boolean = True
 
             If Quantita = 0 Then
-                msg = "La quantità deve essere diversa da zero."
                 flg = False
-                MsgValidazione = msg
+                MsgValidazione = "La quantità deve essere diversa da zero."
             End If
 
             Return flg
